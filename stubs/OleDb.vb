@@ -2,6 +2,7 @@
 ' throws NotImplementedException. The same class names, in namespace System.Data.OleDb and
 ' compiled into App, hand the work to SQLite through Mono.Data.Sqlite. Only what the pages call.
 Imports System.Data.Common
+Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
 Namespace System.Data.OleDb
@@ -78,8 +79,9 @@ Namespace System.Data.OleDb
             Me.Connection = connection
         End Sub
 
+        ''' <summary>Jet reads a number run into a keyword ("索引序号=1and ..."); SQLite needs a space.</summary>
         Friend Function ToSqlite() As SqliteCommand
-            Dim cmd As New SqliteCommand(Sql, Connection.Inner)
+            Dim cmd As New SqliteCommand(Regex.Replace(Sql, "(\d)(?=and\b)", "$1 ", RegexOptions.IgnoreCase), Connection.Inner)
             For Each p As OleDbParameter In Parameters.Items
                 Dim value As Object = p.Value
                 If p.Type = OleDbType.Double Then value = Convert.ToDouble(value)

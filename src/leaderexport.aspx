@@ -1,0 +1,17 @@
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="leaderexport.aspx.vb" Inherits="leaderexport" %>
+<!DOCTYPE html>
+<html>
+<head runat="server">
+    <meta charset="utf-8" />
+    <title>领队教练信息</title>
+</head>
+<body>
+    <form id="form1" runat="server">
+        <h2><asp:Label ID="Lbydhname" runat="server"></asp:Label></h2>
+        <p><asp:Label ID="Label1" runat="server" Text="领队教练信息"></asp:Label>
+            <asp:Button ID="Button1" runat="server" Text="导出Excel" />
+            <asp:Button ID="Button2" runat="server" Text="返回" /></p>
+        <asp:GridView ID="GridView1" runat="server"></asp:GridView>
+    </form>
+</body>
+</html>
