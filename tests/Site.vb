@@ -36,7 +36,7 @@ End Module
 
 ''' <summary>Drives the site as a browser does: GET, then POST the form back with the session cookie.</summary>
 Public Class Browser
-    Private ReadOnly client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer}) With {.BaseAddress = New Uri(BaseUrl)}
+    Public ReadOnly Client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer}) With {.BaseAddress = New Uri(BaseUrl)}
     Public Html As String
     Public Url As String
     Public LastResponse As HttpResponseMessage
@@ -49,7 +49,7 @@ Public Class Browser
     End Function
 
     Public Function Open(path As String) As String
-        Return Send(client.GetAsync(path).Result)
+        Return Send(Client.GetAsync(path).Result)
     End Function
 
     ''' <summary>Posts the current form with its fields as shown, changed by <paramref name="fields"/>, and the button pressed.</summary>
@@ -84,7 +84,7 @@ Public Class Browser
             Next
             content = multi
         End If
-        Return Send(client.PostAsync(action, content).Result)
+        Return Send(Client.PostAsync(action, content).Result)
     End Function
 
     Private Function Send(response As HttpResponseMessage) As String
