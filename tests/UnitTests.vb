@@ -157,5 +157,6 @@ Public Class UnitTests
         Assert.Contains("<script>window.open('guiz.aspx');</script>", b.Html)
         b.Post("Button7")
         Assert.Equal("/login.aspx", b.Url)
+        Assert.Contains("name=""TextBox2""", b.Html)
     End Sub
 End Class
