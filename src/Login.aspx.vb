@@ -46,12 +46,12 @@ Partial Public Class Login
         End If
         Session("User_ID") = ydhid
         Session("oledbconnstr_ID") = connstr
+        Session("User_PWD") = TextBox2.Text
         If ds.Tables("ydhinfo").Rows.Count > 0 Then
             Session("admin_manger") = "1"
             Response.Redirect("config.aspx")
         Else
             Session("admin_manger") = "0"
-            Session("User_PWD") = TextBox2.Text
             Response.Redirect("newservice.aspx")
         End If
     End Sub

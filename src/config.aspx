@@ -14,6 +14,7 @@
             <asp:Button ID="Button14" runat="server" Text="参赛单位密码" />
             <asp:Button ID="Button2" runat="server" Text="运动员报名信息" />
             <asp:Button ID="Button4" runat="server" Text="领队教练信息" />
+            <asp:HyperLink ID="HyperLink1" runat="server" NavigateUrl="newservice.aspx">参赛单位报名</asp:HyperLink>
             <asp:Button ID="Button1" runat="server" Text="管理员密码" />
             <asp:Button ID="Button5" runat="server" Text="退出" />
         </p>

@@ -78,6 +78,22 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub AdministratorOpensAnyUnitsViewAndLeadersFromConfigWithoutItsPassword()
+        Sql(meet, "update maininfo set 姓名='赵六' where 运动员号码=1201;")
+        Assert.Contains("href=""newservice.aspx"">参赛单位报名</a>", b.Html)
+        Dim page As String = b.Open("newservice.aspx")
+        Assert.Contains("<管理员模式>", page)
+        Dim unit As New Dictionary(Of String, String) From {{"DropDownList6", "2.  第二中学         甲组"}}
+        b.Post("Button6", unit)
+        Assert.Equal("/xmview.aspx", b.Url)
+        Assert.Contains("<td>1201</td><td>赵六</td>", b.Html)
+        b.Html = page
+        b.Post("Button5", unit)
+        Assert.Equal("/leaderedit.aspx", b.Url)
+        Assert.Contains("单位：第二中学　组别：甲组", b.Html)
+    End Sub
+
+    <Fact>
     Public Sub PwdviewListsUnitsWithRangesAndPasswords()
         b.Post("Button14")
         Assert.Equal("运动会：" & meet, b.Text("Label1"))
