@@ -95,19 +95,31 @@ Namespace System.Data.OleDb
         Public SelectCommand As OleDbCommand
         Friend HasBuilder As Boolean
         Private inner As SqliteDataAdapter
+        Private builder As SqliteCommandBuilder
 
         ''' <summary>Fills from the current SelectCommand; a later Update writes back through it.</summary>
         Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
             inner = New SqliteDataAdapter(SelectCommand.ToSqlite())
             If HasBuilder Then
-                Dim builder As New SqliteCommandBuilder(inner)
+                builder = New SqliteCommandBuilder(inner)
             End If
-            Return inner.Fill(dataSet, srcTable)
+            Fill = inner.Fill(dataSet, srcTable)
+            Release(inner.SelectCommand)
         End Function
 
         Public Function Update(ByVal dataTable As DataTable) As Integer
-            Return inner.Update(dataTable)
+            Update = inner.Update(dataTable)
+            Release(builder.GetUpdateCommand())
+            Release(inner.SelectCommand)
         End Function
+
+        ''' <summary>
+        ''' Jet lets the database file go when the connection closes; SQLite keeps it open until every
+        ''' statement that a command has prepared is finalized, which setting its connection again does.
+        ''' </summary>
+        Private Shared Sub Release(ByVal cmd As SqliteCommand)
+            cmd.Connection = cmd.Connection
+        End Sub
     End Class
 
     ''' <summary>Makes the UPDATE (and INSERT, DELETE) commands that the adapter's Update needs.</summary>
