@@ -5,7 +5,8 @@ Partial Class deletedata
     Dim OleDbCon As New System.Data.OleDb.OleDbConnection
 
     ''' <summary>
-    ''' Opens and returns the page-wide connection; each handler below closes it after its Update.
+    ''' Opens and returns the page-wide connection; each handler below closes it after its Update,
+    ''' and Page_Unload closes it on any other way out.
     ''' </summary>
     Public Function connectData()
         Try
@@ -24,11 +25,11 @@ Partial Class deletedata
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If Not IsPostBack Then
+            connectData()
+
             ' User_ydhname must already be set in the session.
             Lbydhname.Text = Session("User_ydhname").ToString
             Label1.Text = Session("User_ydhname").ToString
-
-            connectData()
 
             Dim ds As DataSet
             Dim dt As DataTable
@@ -150,6 +151,10 @@ Partial Class deletedata
         Response.End()
     End Sub
 
+    Protected Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        OleDbCon.Close()
+    End Sub
+
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Response.Redirect("guizconfig.aspx")
     End Sub
@@ -203,7 +208,7 @@ Partial Class deletedata
             OleDbCon.Close()
             Label3.Text = "报名截止日期保存成功！"
 
-        Catch
+        Catch ex As FormatException
             Label3.Text = "输入的时间日期格式不正确,正确格式：2010-06-11"
         End Try
 

@@ -14,6 +14,7 @@ Partial Class exportdata
             Dim connstr As String
             ' A missing session value throws here, and the catch sends the user to the login page.
             connstr = Session("oledbconnstr_ID").ToString
+            OleDbCon.Close()
             OleDbCon = New OleDbConnection(connstr)
             OleDbCon.Open()
         Catch exp As Exception
@@ -63,7 +64,7 @@ Partial Class exportdata
 
         ' The filename is URL-encoded so the Chinese name survives in the header.
         Response.AppendHeader("Content-Disposition", "attachment;filename=" & Server.UrlEncode(filename))
-        Response.ContentEncoding = System.Text.Encoding.UTF7
+        Response.ContentEncoding = System.Text.Encoding.UTF8
         Response.ContentType = "application/ms-excel"
         EnableViewState = False
 

@@ -47,6 +47,7 @@ Partial Class guiz
         If Not IsPostBack Then
             connectData()
             getguiz()
+            OleDbCon.Close()
             Lbydhname.Text = Session("User_ydhname").ToString
         End If
 

@@ -47,6 +47,7 @@ Partial Class guizconfig
         If Not IsPostBack Then
             connectData()
             getguiz()
+            OleDbCon.Close()
             Lbydhname.Text = Session("User_ydhname").ToString + "竞赛规程"
         End If
     End Sub
@@ -83,8 +84,9 @@ Partial Class guizconfig
             Response.Redirect(updatestring)
         Catch err As Exception
             Return
+        Finally
+            OleDbCon.Close()
         End Try
-        OleDbCon.Close()
 
     End Sub
 End Class

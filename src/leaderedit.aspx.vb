@@ -11,6 +11,7 @@ Partial Class leaderedit
         Try
             Dim connstr As String
             connstr = Session("oledbconnstr_ID").ToString
+            OleDbCon.Close()
             OleDbCon = New OleDbConnection(connstr)
             OleDbCon.Open()
         Catch exp As Exception
@@ -173,6 +174,9 @@ Partial Class leaderedit
         Me.Label1.Text = "点击<编辑>进行设置！"
         Me.Lbydhname.Text = Session("User_ydhname").ToString
 
+    End Sub
+    Protected Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        OleDbCon.Close()
     End Sub
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
 

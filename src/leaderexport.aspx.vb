@@ -34,7 +34,7 @@ Partial Class leaderexport
         Response.Buffer = True
         Response.Charset = "utf-8"
         Response.AppendHeader("Content-Disposition", "attachment;filename=" & Server.UrlEncode("领队教练信息.xls"))
-        Response.ContentEncoding = System.Text.Encoding.UTF7
+        Response.ContentEncoding = System.Text.Encoding.UTF8
         Response.ContentType = "application/ms-excel"
         EnableViewState = False
 

@@ -7,8 +7,8 @@ Partial Public Class newtest
     Inherits System.Web.UI.Page
 
     ''' <summary>
-    ''' Every connectData call replaces this field with a newly opened connection. The handlers use
-    ''' this field, not connectData's return value.
+    ''' Every connectData call closes the connection in this field and replaces it with a newly opened
+    ''' one; Page_Unload closes the last. The handlers use this field, not connectData's return value.
     ''' </summary>
     Dim OleDbCon As New OleDb.OleDbConnection
 
@@ -29,6 +29,7 @@ Partial Public Class newtest
             Dim connstr As String
             connstr = Session("oledbconnstr_ID").ToString   '使用全局变量连接数据库
 
+            OleDbCon.Close()    '关闭上次打开的连接
             OleDbCon = New OleDb.OleDbConnection(connstr)  '建立数据库连接
             OleDbCon.Open()    '打开数据库
             Return connstr
@@ -930,6 +931,7 @@ Partial Public Class newtest
                 For Each xmrow3 As DataRow In myrstjx.Tables("allxm").Rows
                     xmid = xmrow3.Item("xmid")
                 Next
+                myrstjx.Clear()
                 ' Events with xmid up to 100 count toward the individual limit grxz. Events with
                 ' xmid 101 to 140 count toward the relay limit jlxz.
                 If xmid <= 100 Then
@@ -954,6 +956,7 @@ Partial Public Class newtest
                 For Each xmrow3 As DataRow In myrstjx.Tables("allxm").Rows
                     xmid = xmrow3.Item("xmid")
                 Next
+                myrstjx.Clear()
                 If xmid <= 100 Then
                     gr = gr + 1
                 End If
@@ -976,6 +979,7 @@ Partial Public Class newtest
                 For Each xmrow3 As DataRow In myrstjx.Tables("allxm").Rows
                     xmid = xmrow3.Item("xmid")
                 Next
+                myrstjx.Clear()
                 If xmid <= 100 Then
                     gr = gr + 1
                 End If
@@ -997,6 +1001,7 @@ Partial Public Class newtest
                 For Each xmrow3 As DataRow In myrstjx.Tables("allxm").Rows
                     xmid = xmrow3.Item("xmid")
                 Next
+                myrstjx.Clear()
                 If xmid <= 100 Then
                     gr = gr + 1
                 End If
@@ -1035,8 +1040,9 @@ Partial Public Class newtest
         connectData() '使用全局变量连接数据库
         Dim myds As DataSet
         Dim dr As DataRow  '定义行
-        ' Each row is written back as soon as it has been checked. If a gap in the names shows up
-        ' on a later row, the earlier rows are already saved.
+        Dim allrows As New DataSet '全部行检查完毕后一起保存
+        ' The rows are written back together once the last row has been checked, so a gap in the
+        ' names saves none of them.
         For i = 0 To kl - 1
             Dim hm As Label '定义运动员号数
 
@@ -1150,9 +1156,10 @@ Partial Public Class newtest
                 End If
 
             Next
+            allrows.Merge(myds)
             Try
-                If lr2 <= 2 Then
-                    da.Update(myds.Tables("maininfo"))
+                If lr2 <= 2 And i = kl - 1 Then
+                    da.Update(allrows.Tables("maininfo"))
                     Label1.Text = "提示：运动员报名信息保存成功！"
                     GridView1.Visible = False
                     Button2.Visible = False
@@ -1175,6 +1182,10 @@ Partial Public Class newtest
         Response.Redirect("http://www.vendor-site.example")
 
 
+    End Sub
+
+    Protected Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        OleDbCon.Close() '关闭数据库
     End Sub
 
     Protected Sub Button9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button9.Click

@@ -12,6 +12,7 @@ Partial Public Class photoreg
     Function connectData()
         Try
             Dim strcon As String = Session("oledbconnstr_ID").ToString
+            OleDbCon.Close()
             OleDbCon = New OleDbConnection(strcon)
             OleDbCon.Open()
             connectData = strcon
@@ -566,7 +567,7 @@ Partial Public Class photoreg
             Dim savepath As String = lb.Text
             If fu.PostedFile.ContentType = "image/pjpeg" OrElse fu.PostedFile.ContentType = "image/jpeg" Then
                 savepath = "\" & savepath & ".jpg"
-            Else
+            ElseIf fu.PostedFile.ContentLength > 0 Then
                 Response.Write("<script>alert('" & "请选择JPG格式的照片文件！" & "')</script>")
                 Exit Sub
             End If
@@ -622,7 +623,7 @@ Partial Public Class photoreg
             Dim savepath As String = lb.Text
             If fu.PostedFile.ContentType = "image/pjpeg" OrElse fu.PostedFile.ContentType = "image/jpeg" Then
                 savepath = "\" & savepath & ".jpg"
-            Else
+            ElseIf fu.PostedFile.ContentLength > 0 Then
                 Response.Write("<script>alert('" & "请选择JPG格式的照片文件！" & "')</script>")
                 Exit For
             End If
@@ -634,6 +635,10 @@ Partial Public Class photoreg
 
         Next
 
+    End Sub
+
+    Protected Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        OleDbCon.Close()
     End Sub
 
     Protected Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click

@@ -95,6 +95,10 @@ Partial Public Class userpwd
         OleDbCon.Close()
     End Sub
 
+    Protected Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        OleDbCon.Close()
+    End Sub
+
     Protected Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Response.Redirect("newservice.aspx")
     End Sub

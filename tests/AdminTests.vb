@@ -54,11 +54,13 @@ Public Class AdminTests
         b.Post("Button1")
         Assert.Equal("/guizconfig.aspx", b.Url)
         Assert.StartsWith("一、比赛时间", b.Text("TextBox1"))
+        Assert.Equal(0, OpenHandles(meet))
         b.Post("Button3", New Dictionary(Of String, String) From {{"TextBox1", "新的竞赛规程"}})
         Assert.Equal("/config.aspx", b.Url)
         b.Open("guiz.aspx")
         Assert.Equal("新的竞赛规程", b.Text("TextBox1"))
         Assert.Contains("readonly", b.Html)
+        Assert.Equal(0, OpenHandles(meet))
     End Sub
 
     <Fact>
@@ -67,12 +69,11 @@ Public Class AdminTests
         b.Post("Button2")
         Assert.Contains("<td>赵六</td>", b.Html)
         Assert.DoesNotContain("<td>1002</td>", b.Html)
+        Assert.Equal(0, OpenHandles(meet))
         b.Post("Button1")
         Assert.Equal("application/ms-excel", b.LastResponse.Content.Headers.ContentType.MediaType)
         Assert.Contains(Uri.EscapeDataString("运动员报名信息.xls").ToLower(), b.LastResponse.Content.Headers.GetValues("Content-Disposition").First())
-#Disable Warning SYSLIB0001
-        Dim sheet As String = Encoding.UTF7.GetString(b.LastResponse.Content.ReadAsByteArrayAsync().Result)
-#Enable Warning SYSLIB0001
+        Dim sheet As String = Encoding.UTF8.GetString(b.LastResponse.Content.ReadAsByteArrayAsync().Result)
         Assert.Contains("<td>1001</td><td>第一中学</td><td>赵六</td>", sheet)
         Assert.DoesNotContain("<form", sheet)
     End Sub

@@ -35,7 +35,9 @@ Public Class LoginTests
         Dim b As Browser = Browser.Login(NewMeet(), "admin888")
         b.Post("Button5")
         Assert.Equal("/Login.aspx", b.Url)
-        b.Open("config.aspx")
-        Assert.Equal("/Login.aspx", b.Url)
+        For Each page As String In {"config.aspx", "deletedata.aspx", "pwdview.aspx"}
+            b.Open(page)
+            Assert.Equal("/Login.aspx", b.Url)
+        Next
     End Sub
 End Class

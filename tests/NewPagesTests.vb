@@ -37,9 +37,7 @@ Public Class NewPagesTests
         b.Post("Button1")
         Assert.Equal("application/ms-excel", b.LastResponse.Content.Headers.ContentType.MediaType)
         Assert.Contains("attachment", b.LastResponse.Content.Headers.GetValues("Content-Disposition").First())
-#Disable Warning SYSLIB0001
-        Assert.Contains(row, Encoding.UTF7.GetString(b.LastResponse.Content.ReadAsByteArrayAsync().Result))
-#Enable Warning SYSLIB0001
+        Assert.Contains(row, Encoding.UTF8.GetString(b.LastResponse.Content.ReadAsByteArrayAsync().Result))
         b.Html = page
         b.Post("Button2")
         Assert.Equal("/config.aspx", b.Url)

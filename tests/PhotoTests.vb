@@ -58,19 +58,20 @@ Public Class PhotoTests
         b.Post(UnitTests.Cell(0, "Button6"), files:=New Dictionary(Of String, Tuple(Of String, String, Byte())) From {{UnitTests.Cell(0, "FileUpload1"), Jpg("a.jpg", first)}})
         Assert.Equal(first, Saved(1001))
 
+        ' A row left without a file is passed over by Button2 and Button1; the rows after it are saved.
         Dim second As Byte() = Jpeg.Concat(Guid.NewGuid().ToByteArray()).ToArray()
         b.Html = grid
-        b.Post("Button2", files:=New Dictionary(Of String, Tuple(Of String, String, Byte())) From {
-            {UnitTests.Cell(0, "FileUpload1"), Jpg("a.jpg", second)}, {UnitTests.Cell(1, "FileUpload1"), Jpg("b.jpg", second)}})
+        b.Post("Button2", files:=New Dictionary(Of String, Tuple(Of String, String, Byte())) From {{UnitTests.Cell(1, "FileUpload1"), Jpg("b.jpg", second)}})
         Assert.Equal("运动员照片上传成功！", b.Alerts())
-        Assert.Equal(second, Saved(1001))
+        Assert.Equal(first, Saved(1001))
         Assert.Equal(second, Saved(1002))
 
         b.Html = grid
-        b.Post("Button1", files:=New Dictionary(Of String, Tuple(Of String, String, Byte())) From {
-            {UnitTests.Cell(0, "FileUpload1"), Jpg("a.jpg", first)}, {UnitTests.Cell(1, "FileUpload1"), Jpg("b.jpg", first)}})
+        b.Post("Button1", files:=New Dictionary(Of String, Tuple(Of String, String, Byte())) From {{UnitTests.Cell(1, "FileUpload1"), Jpg("b.jpg", first)}})
+        Assert.Equal("", b.Alerts())
         Assert.Equal(first, Saved(1002))
         Assert.Equal(first, Browser.Login(meet, "111111").Client.GetByteArrayAsync("uploadphotos/1002.jpg").Result)
+        Assert.Equal(0, OpenHandles(meet))
     End Sub
 
     <Fact>

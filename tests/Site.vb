@@ -32,6 +32,13 @@ Public Module Site
             Return output.Trim()
         End Using
     End Function
+
+    ''' <summary>How many files the site's server process (run/fastcgi.pid) holds open on a meet's database.</summary>
+    Public Function OpenHandles(meet As String) As Integer
+        Dim server As String = File.ReadAllText(Path.Combine(AppData, "../../run/fastcgi.pid")).Trim()
+        Dim db As String = Path.Combine(AppData, meet & ".db")
+        Return Directory.GetFiles("/proc/" & server & "/fd").Count(Function(fd) New FileInfo(fd).LinkTarget = db)
+    End Function
 End Module
 
 ''' <summary>Drives the site as a browser does: GET, then POST the form back with the session cookie.</summary>
@@ -81,6 +88,14 @@ Public Class Browser
                 Dim part As New ByteArrayContent(kv.Value.Item3)
                 part.Headers.ContentType = New Headers.MediaTypeHeaderValue(kv.Value.Item2)
                 multi.Add(part, kv.Key, kv.Value.Item1)
+            Next
+            ' A file input left empty is sent as a browser sends it: no file name, no bytes.
+            For Each m As Match In Regex.Matches(Html, "<input[^>]*type=""file""[^>]*>")
+                If files.ContainsKey(Attr(m.Value, "name")) Then Continue For
+                Dim empty As New ByteArrayContent({})
+                empty.Headers.ContentType = New Headers.MediaTypeHeaderValue("application/octet-stream")
+                empty.Headers.ContentDisposition = New Headers.ContentDispositionHeaderValue("form-data") With {.Name = """" & Attr(m.Value, "name") & """", .FileName = """"""}
+                multi.Add(empty)
             Next
             content = multi
         End If

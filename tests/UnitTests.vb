@@ -68,6 +68,7 @@ Public Class UnitTests
         Assert.Equal({"未选择", "铅球"}, b.Selected("DropDownList2").Take(2))
         Assert.Equal("4×100米接力", b.Selected("DropDownList4")(0))
         Assert.Equal({"测验", "比赛"}, b.Selected("DropDownList5").Take(2))
+        Assert.Equal(0, OpenHandles(meet))
     End Sub
 
     <Theory>
@@ -96,11 +97,10 @@ Public Class UnitTests
         b.Post("Button2", f)
         If rule = "gap" Then
             Assert.Equal("提示：保存失败,请连续登记运动员报名信息！", b.Text("Label1"))
-            Assert.Equal("", Sql(meet, "select 姓名 from maininfo where 运动员号码=1003;"))
         Else
             Assert.Equal("请检查报名有效性:" & alert, b.Alerts())
-            Assert.Equal("0", Sql(meet, "select count(*) from maininfo where 姓名<>'';"))
         End If
+        Assert.Equal("0", Sql(meet, "select count(*) from maininfo where 姓名<>'';"))
     End Sub
 
     <Fact>
@@ -146,6 +146,7 @@ Public Class UnitTests
         b.Post("DataList3$ctl00$ButtonEdit")
         b.Post("DataList3$ctl00$ButtonCancel", New Dictionary(Of String, String) From {{"DataList3$ctl00$Tbmanleader", "改了"}})
         Assert.Equal("王领队|李教练|赵医生|钱干事|13800000000", Sql(meet, "select 领队,教练,医生,工作人员,联系电话 from groupinfo where 索引序号=2;"))
+        Assert.Equal(0, OpenHandles(meet))
         b.Post("Button1")
         Assert.Equal("/newservice.aspx", b.Url)
     End Sub
