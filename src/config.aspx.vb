@@ -58,7 +58,7 @@ Partial Class config
 
     End Function
 
-    Protected Sub Button1_Click(sender As Object, e As EventArgs) Handles Button11.Click
+    Protected Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         Response.Redirect("deletedata.aspx")
     End Sub
 
@@ -76,7 +76,7 @@ Partial Class config
         Response.Redirect("pwdview.aspx")
     End Sub
 
-    Protected Sub Button2_Click1(sender As Object, e As EventArgs) Handles Button2.Click
+    Protected Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Response.Redirect("exportdata.aspx")
     End Sub
 
@@ -88,7 +88,7 @@ Partial Class config
         Response.Redirect("Login.aspx")
     End Sub
 
-    Protected Sub Button1_Click1(sender As Object, e As EventArgs) Handles Button1.Click
+    Protected Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Response.Redirect("adminpwd.aspx")
     End Sub
 End Class

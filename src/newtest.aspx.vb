@@ -813,7 +813,7 @@ Partial Public Class newtest
     ''' checks run in this order: per-event count for the unit, then per-athlete limits, then
     ''' saving. The first failure ends the handler.
     ''' </summary>
-    Protected Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Protected Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         '验证数据正确性: 1 体校中项目是否超标；2 每个单项中的报名人数是否满足规则要求。
         '获得组别别数内容
         connectData() '使用全局变量连接数据库 
@@ -1178,7 +1178,7 @@ Partial Public Class newtest
 
     End Sub
 
-    Protected Sub Button8_Click1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button8.Click
+    Protected Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button8.Click
         Response.Redirect("http://www.vendor-site.example")
 
 

@@ -70,13 +70,13 @@ Partial Public Class photoreg
 
     End Sub
     Private Sub regetxiangmum()
-        Dim row, i As Integer
-        row = GridView1.Rows.Count
+        Dim rowcount, i As Integer
+        rowcount = GridView1.Rows.Count
         connectData()
-        For i = 0 To row - 1
+        For i = 0 To rowcount - 1
             Dim lb As Label = DirectCast(GridView1.Rows(i).Cells(1).FindControl("labelhm"), Label)
-            Dim he As Image = DirectCast(GridView1.Rows(i).Cells(1).FindControl("Image1"), Image)
-            he.ImageUrl = "uploadphotos" & "/" & lb.Text & ".jpg"
+            Dim photo As Image = DirectCast(GridView1.Rows(i).Cells(1).FindControl("Image1"), Image)
+            photo.ImageUrl = "uploadphotos" & "/" & lb.Text & ".jpg"
 
 
         Next
@@ -557,11 +557,11 @@ Partial Public Class photoreg
         Response.Redirect("newservice.aspx")
     End Sub
 
-    Protected Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim row, i As Integer
-        row = GridView1.Rows.Count
+    Protected Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim rowcount, i As Integer
+        rowcount = GridView1.Rows.Count
         connectData()
-        For i = 0 To row - 1
+        For i = 0 To rowcount - 1
             Dim lb As Label = DirectCast(GridView1.Rows(i).Cells(1).FindControl("labelhm"), Label)
             Dim fu As FileUpload = DirectCast(GridView1.Rows(i).Cells(1).FindControl("FileUpload1"), FileUpload)
             Dim savepath As String = lb.Text
@@ -614,10 +614,10 @@ Partial Public Class photoreg
     End Sub
 
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim row, i As Integer
-        row = GridView1.Rows.Count
+        Dim rowcount, i As Integer
+        rowcount = GridView1.Rows.Count
         connectData()
-        For i = 0 To row - 1
+        For i = 0 To rowcount - 1
             Dim lb As Label = DirectCast(GridView1.Rows(i).Cells(1).FindControl("labelhm"), Label)
             Dim fu As FileUpload = DirectCast(GridView1.Rows(i).Cells(1).FindControl("FileUpload1"), FileUpload)
             Dim savepath As String = lb.Text
