@@ -23,7 +23,6 @@ Partial Class config
         Dim OleDbRow As DataRow
 
         OleDbDataset1 = New DataSet("ydhinfo")
-        Dim oleDbDataTable As DataTable = OleDbDataset1.Tables("ydhinfo")
 
         OleDbDataAdapter1 = New OleDbDataAdapter
         OleDbDataAdapter1 = New OleDbDataAdapter()

@@ -32,14 +32,12 @@ Partial Class deletedata
             Label1.Text = Session("User_ydhname").ToString
 
             Dim ds As DataSet
-            Dim dt As DataTable
             Dim da As OleDb.OleDbDataAdapter
             Dim oleDbCmdBd As System.Data.OleDb.OleDbCommandBuilder
             Dim dr As DataRow
 
             ds = New DataSet()
             ds = New DataSet("ydhinfo")
-            dt = ds.Tables("mingcheng")
 
             da = New OleDb.OleDbDataAdapter()
             da = New OleDb.OleDbDataAdapter()
@@ -71,14 +69,12 @@ Partial Class deletedata
         connectData()
 
         Dim ds As DataSet
-        Dim dt As DataTable
         Dim da As OleDb.OleDbDataAdapter
         Dim oleDbCmdBd As System.Data.OleDb.OleDbCommandBuilder
         Dim dr As DataRow
 
         ds = New DataSet()
         ds = New DataSet("ydhinfo")
-        dt = ds.Tables("mingcheng")
 
         da = New OleDb.OleDbDataAdapter()
         da = New OleDb.OleDbDataAdapter()
@@ -178,13 +174,11 @@ Partial Class deletedata
             connectData()
 
             Dim ds As DataSet
-            Dim dt As DataTable
             Dim da As OleDb.OleDbDataAdapter
             Dim oleDbCmdBd As System.Data.OleDb.OleDbCommandBuilder
             Dim dr As DataRow
             ds = New DataSet()
             ds = New DataSet("ydhinfo")
-            dt = ds.Tables("mingcheng")
 
             da = New OleDb.OleDbDataAdapter()
             da = New OleDb.OleDbDataAdapter()

@@ -25,7 +25,6 @@ Partial Class guizconfig
 
         OleDbDataset1 = New DataSet("ydhinfo")
 
-        Dim oleDbDataTable As DataTable = OleDbDataset1.Tables("ydhinfo")
 
         OleDbDataAdapter1 = New OleDbDataAdapter
         OleDbDataAdapter1 = New OleDbDataAdapter()

@@ -78,8 +78,6 @@ Partial Class leaderedit
                 Dim myDS1 As DataSet  ' 创建 DataSet 
                 myDS1 = New DataSet()
                 myDS1 = New DataSet("groupinfo")
-                Dim myDT As DataTable
-                myDT = myDS1.Tables("单位名称")
                 '将数据保存到 DataSet 中
                 Dim oleAdapter As OleDbDataAdapter
                 oleAdapter = New OleDbDataAdapter()
@@ -131,16 +129,6 @@ Partial Class leaderedit
                     Me.Label1.Text = "数据保存失败！"
                 End If
 
-
-                Dim myDS2 As DataSet  ' 创建 DataSet 
-                myDS2 = New DataSet()
-                Dim oleAdapter2 As OleDbDataAdapter
-                oleAdapter2 = New OleDbDataAdapter()
-                oleAdapter2 = New OleDbDataAdapter()
-                oleAdapter2.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
-                Dim cmdBuilder2 As New OleDbCommandBuilder(oleAdapter2)
-                oleAdapter2.Fill(myDS2, "groupinfo")
-
             Case "canceledit"
                 DataList3.EditItemIndex = -1
 
@@ -161,9 +149,6 @@ Partial Class leaderedit
             Me.Lbltype.Text = "<参赛单位模式>"
 
         End If
-        Dim xmview_ID As Integer
-
-        xmview_ID = Session("xmview_ID")
         If Not IsPostBack Then
             Me.DataList3.DataSource = groupGetData()
             Me.DataList3.DataBind()

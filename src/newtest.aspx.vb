@@ -12,8 +12,6 @@ Partial Public Class newtest
     ''' </summary>
     Dim OleDbCon As New OleDb.OleDbConnection
 
-    Dim hmminnum As String '范围最小数
-    Dim hmmaxnum As String '范围最大数
     ''' <summary>
     ''' A page field is not kept between requests. It must be set in the same click handler before
     ''' regetxiangmum reads it.
@@ -48,9 +46,7 @@ Partial Public Class newtest
     Private Sub ydhname()
         Dim myds As New DataSet
         Dim dr As DataRow  '定义行
-        '当创建数据集表不是从数据库中获取时自己定义一个数据表
         myds = New DataSet("ydhinfo")
-        Dim dst As DataTable = myds.Tables("ydhinfo")
         Dim da As New OleDb.OleDbDataAdapter
         da = New OleDb.OleDbDataAdapter
         da.SelectCommand = New OleDb.OleDbCommand("select * from ydhinfo", OleDbCon)
@@ -70,9 +66,7 @@ Partial Public Class newtest
         connectData() '使用全局变量连接数据库 
         Dim myds As New DataSet
         Dim dr As DataRow  '定义行
-        '当创建数据集表不是从数据库中获取时自己定义一个数据表
         myds = New DataSet("groupinfo")
-        Dim dst As DataTable = myds.Tables("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
         da = New OleDb.OleDbDataAdapter
         da.SelectCommand = New OleDb.OleDbCommand("select 索引序号,单位名称,组别 from groupinfo order by 索引序号", OleDbCon)
@@ -96,10 +90,8 @@ Partial Public Class newtest
             Dim mylabel As Label '定义运动员号数
             Dim OleDbCom As OleDb.OleDbCommandBuilder
             Dim dr As DataRow  '定义行
-            '当创建数据集表不是从数据库中获取时自己定义一个数据表
             Dim myds As New DataSet
             myds = New DataSet("xiangmushezhi")
-            Dim dst As DataTable = myds.Tables("xiangmushezhi")
 
             Dim da As New OleDb.OleDbDataAdapter
             da = New OleDb.OleDbDataAdapter
@@ -204,8 +196,6 @@ Partial Public Class newtest
             dbColList5.Items.Add("比赛")
             dbColList5.Items.Add("测验")
             mylabel = DirectCast(Me.GridView1.Rows(im).Cells(1).FindControl("labelhm"), Label)
-            '设置运动员登记
-            Dim dbColList6 As TextBox = DirectCast(Me.GridView1.Rows(im).Cells(1).FindControl("textbox6"), TextBox) '注册ID
 
             da.SelectCommand = New OleDb.OleDbCommand("SELECT 运动员号码,姓名,参赛项目1,参赛项目2,参赛项目3,参赛项目4,ID1,ID2,ID3,ID4,参赛类型,注册ID,出生日期 from maininfo where 运动员号码=?", OleDbCon)
             da.SelectCommand.Parameters.AddWithValue("@hm", mylabel.Text)
@@ -258,7 +248,6 @@ Partial Public Class newtest
         '验证密码
         Dim compwid As Integer = 0
         myds = New DataSet("groupinfo")
-        Dim dst As DataTable = myds.Tables("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
         da = New OleDb.OleDbDataAdapter
 
@@ -282,9 +271,7 @@ Partial Public Class newtest
         Else
             Dim myds1 As New DataSet
             Dim dr1 As DataRow  '定义行
-            '当创建数据集表不是从数据库中获取时自己定义一个数据表
             myds1 = New DataSet("groupinfo")
-            Dim dst1 As DataTable = myds1.Tables("单位名称")
             Dim da1 As New OleDb.OleDbDataAdapter
             da1 = New OleDb.OleDbDataAdapter
             da1.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo", OleDbCon)
@@ -318,7 +305,6 @@ Partial Public Class newtest
         '验证密码
         Dim compwid As Integer = 0
         myds = New DataSet("groupinfo")
-        Dim dst As DataTable = myds.Tables("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
         da = New OleDb.OleDbDataAdapter
 
@@ -340,9 +326,7 @@ Partial Public Class newtest
         Else
             Dim myds1 As New DataSet
             Dim dr1 As DataRow  '定义行
-            '当创建数据集表不是从数据库中获取时自己定义一个数据表
             myds1 = New DataSet("groupinfo")
-            Dim dst1 As DataTable = myds1.Tables("单位名称")
             Dim da1 As New OleDb.OleDbDataAdapter
             da1 = New OleDb.OleDbDataAdapter
             da1.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo", OleDbCon)
@@ -369,9 +353,7 @@ Partial Public Class newtest
 
         Dim myds1 As New DataSet
         Dim dr1 As DataRow  '定义行
-        '当创建数据集表不是从数据库中获取时自己定义一个数据表
         myds1 = New DataSet("groupinfo")
-        Dim dst1 As DataTable = myds1.Tables("单位名称")
         Dim da1 As New OleDb.OleDbDataAdapter
         da1 = New OleDb.OleDbDataAdapter
         da1.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo", OleDbCon)
@@ -397,9 +379,7 @@ Partial Public Class newtest
 
         Dim myds1 As New DataSet
         Dim dr1 As DataRow  '定义行
-        '当创建数据集表不是从数据库中获取时自己定义一个数据表
         myds1 = New DataSet("groupinfo")
-        Dim dst1 As DataTable = myds1.Tables("单位名称")
         Dim da1 As New OleDb.OleDbDataAdapter
         da1 = New OleDb.OleDbDataAdapter
         da1.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo", OleDbCon)
@@ -540,7 +520,6 @@ Partial Public Class newtest
             Dim lasttimedr As DataRow
             Dim lasttimedt As Date
             myds = New DataSet("ydhinfo")
-            Dim mydst As DataTable = myds.Tables("mingcheng")
             Dim myda As New OleDb.OleDbDataAdapter
             myda = New OleDb.OleDbDataAdapter
             myda.SelectCommand = New OleDb.OleDbCommand("select * from ydhinfo", OleDbCon)
@@ -614,7 +593,6 @@ Partial Public Class newtest
         Dim dr As DataRow  '定义行
         '验证密码
         myds = New DataSet("groupinfo")
-        Dim dst As DataTable = myds.Tables("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
         da = New OleDb.OleDbDataAdapter
         '选择索引号与组别号
@@ -707,7 +685,6 @@ Partial Public Class newtest
         Dim dr As DataRow  '定义行
         '验证密码
         myds = New DataSet("groupinfo")
-        Dim dst As DataTable = myds.Tables("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
         da = New OleDb.OleDbDataAdapter
 
@@ -769,7 +746,6 @@ Partial Public Class newtest
         Dim dr As DataRow  '定义行
         '验证密码
         myds = New DataSet("groupinfo")
-        Dim dst As DataTable = myds.Tables("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
         da = New OleDb.OleDbDataAdapter
 

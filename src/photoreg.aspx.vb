@@ -5,9 +5,6 @@ Imports System.Web.UI.WebControls
 Partial Public Class photoreg
     Inherits System.Web.UI.Page
     Private OleDbCon As New OleDbConnection
-    Dim hmminnum As String
-    Dim hmmaxnum As String
-    Dim p_xmsex As String
 
     Function connectData()
         Try
@@ -26,8 +23,6 @@ Partial Public Class photoreg
     Private Sub ydhname()
         Dim ds As New DataSet
         ds = New DataSet("ydhinfo")
-        Dim dv As DataTable
-        dv = ds.Tables("ydhinfo")
         Dim da As New OleDbDataAdapter
         da = New OleDbDataAdapter
         da.SelectCommand = New OleDbCommand("select * from ydhinfo", OleDbCon)
@@ -51,8 +46,6 @@ Partial Public Class photoreg
         connectData()
         Dim ds As New DataSet
         ds = New DataSet("groupinfo")
-        Dim dv As DataTable
-        dv = ds.Tables("groupinfo")
         Dim da As New OleDbDataAdapter
         da = New OleDbDataAdapter
         da.SelectCommand = New OleDbCommand("select 索引序号,单位名称,组别 from groupinfo order by 索引序号", OleDbCon)
@@ -90,8 +83,6 @@ Partial Public Class photoreg
         Dim sqlselect As String
         Dim ds As New DataSet
         ds = New DataSet("groupinfo")
-        Dim dv As DataTable
-        dv = ds.Tables("groupinfo")
 
 
         Dim da As New OleDbDataAdapter
@@ -127,7 +118,6 @@ Partial Public Class photoreg
             ds = New DataSet
             ds = New DataSet("groupinfo")
 
-            dv = ds.Tables("单位名称")
             da = New OleDbDataAdapter
             da = New OleDbDataAdapter
             da.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
@@ -167,8 +157,6 @@ Partial Public Class photoreg
         Dim sqlselect As String
         Dim ds As New DataSet
         ds = New DataSet("groupinfo")
-        Dim dv As DataTable
-        dv = ds.Tables("groupinfo")
 
 
         Dim da As New OleDbDataAdapter
@@ -204,7 +192,6 @@ Partial Public Class photoreg
             ds = New DataSet
             ds = New DataSet("groupinfo")
 
-            dv = ds.Tables("单位名称")
             da = New OleDbDataAdapter
             da = New OleDbDataAdapter
             da.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
@@ -239,8 +226,6 @@ Partial Public Class photoreg
 
         Dim ds As New DataSet
         ds = New DataSet("groupinfo")
-        Dim dv As DataTable
-        dv = ds.Tables("单位名称")
         Dim da As New OleDbDataAdapter
         da = New OleDbDataAdapter
         da.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
@@ -275,8 +260,6 @@ Partial Public Class photoreg
 
         Dim ds As New DataSet
         ds = New DataSet("groupinfo")
-        Dim dv As DataTable
-        dv = ds.Tables("单位名称")
         Dim da As New OleDbDataAdapter
         da = New OleDbDataAdapter
         da.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
@@ -434,8 +417,6 @@ Partial Public Class photoreg
             Dim ds As New DataSet
             Dim validdatetime As Date
             ds = New DataSet("ydhinfo")
-            Dim dv As DataTable
-            dv = ds.Tables("mingcheng")
             Dim da As New OleDbDataAdapter
             da = New OleDbDataAdapter
             da.SelectCommand = New OleDbCommand("select * from ydhinfo", OleDbCon)
@@ -509,7 +490,6 @@ Partial Public Class photoreg
 
 
     Protected Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
-        p_xmsex = "1"
         If (Session("admin_manger").ToString() = "1") Then
 
             adminmanhmfanweiinfo()
@@ -532,7 +512,6 @@ Partial Public Class photoreg
     End Sub
 
     Protected Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
-        p_xmsex = "0"
         If (Session("admin_manger").ToString() = "1") Then
             adminwomenhmfanweiinfo()
         Else
@@ -571,7 +550,6 @@ Partial Public Class photoreg
                 Response.Write("<script>alert('" & "请选择JPG格式的照片文件！" & "')</script>")
                 Exit Sub
             End If
-            Dim sqlinsert As String = " '" & savepath & "' ,"
 
             If fu.PostedFile.ContentLength > 0 Then
                 fu.PostedFile.SaveAs(Server.MapPath(".") + "\uploadphotos" & savepath)
@@ -588,7 +566,6 @@ Partial Public Class photoreg
     Protected Sub GridView1_RowCommand(ByVal sender As Object, ByVal e As GridViewCommandEventArgs) Handles GridView1.RowCommand
         Dim row As GridViewRow = DirectCast(DirectCast(e.CommandSource, Button).Parent.Parent, GridViewRow)
         Dim i As Integer
-        Dim row1 As Integer = GridView1.Rows.Count
         i = row.RowIndex.ToString()
         connectData()
 
@@ -601,7 +578,6 @@ Partial Public Class photoreg
             Response.Write("<script>alert('请选择JPG格式的照片文件！')</script>")
             Exit Sub
         End If
-        Dim sqlinsert As String = " '" & savepath & "' ,"
 
         If fu.PostedFile.ContentLength > 0 Then
             fu.PostedFile.SaveAs(Server.MapPath(".") + "\uploadphotos" & savepath)
@@ -627,7 +603,6 @@ Partial Public Class photoreg
                 Response.Write("<script>alert('" & "请选择JPG格式的照片文件！" & "')</script>")
                 Exit For
             End If
-            Dim sqlinsert As String = " '" & savepath & "' ,"
 
             If fu.PostedFile.ContentLength > 0 Then
                 fu.PostedFile.SaveAs(Server.MapPath(".") + "\uploadphotos" & savepath)

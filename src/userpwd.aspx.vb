@@ -37,7 +37,6 @@ Partial Public Class userpwd
     Protected Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim dr As DataRow
         Dim dst As DataSet
-        Dim mytable As DataTable
         Dim mySqlCommandBuilder As OleDbCommandBuilder
         Dim strsearch As String
         Dim OleDbAdapter1 As OleDbDataAdapter
@@ -59,7 +58,6 @@ Partial Public Class userpwd
         dst = New DataSet
 
         dst = New DataSet("groupinfo")
-        mytable = dst.Tables("groupinfo")
 
         OleDbAdapter1 = New OleDbDataAdapter
 
