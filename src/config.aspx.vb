@@ -18,14 +18,13 @@ Partial Class config
     End Function
     Private Sub ydhname()
         Dim OleDbDataAdapter1 As OleDbDataAdapter
-        Dim OleDbDataset1 As DataSet = New DataSet
+        Dim OleDbDataset1 As DataSet
         Dim oleDbCommandBuilder1 As OleDbCommandBuilder
         Dim OleDbRow As DataRow
 
         OleDbDataset1 = New DataSet("ydhinfo")
 
         OleDbDataAdapter1 = New OleDbDataAdapter
-        OleDbDataAdapter1 = New OleDbDataAdapter()
         OleDbDataAdapter1.SelectCommand = New OleDbCommand("select * from ydhinfo", OleDbCon)
         oleDbCommandBuilder1 = New OleDbCommandBuilder(OleDbDataAdapter1)
         OleDbDataAdapter1.Fill(OleDbDataset1, "ydhinfo")

@@ -36,10 +36,8 @@ Partial Class deletedata
             Dim oleDbCmdBd As System.Data.OleDb.OleDbCommandBuilder
             Dim dr As DataRow
 
-            ds = New DataSet()
             ds = New DataSet("ydhinfo")
 
-            da = New OleDb.OleDbDataAdapter()
             da = New OleDb.OleDbDataAdapter()
 
             da.SelectCommand = _
@@ -73,10 +71,8 @@ Partial Class deletedata
         Dim oleDbCmdBd As System.Data.OleDb.OleDbCommandBuilder
         Dim dr As DataRow
 
-        ds = New DataSet()
         ds = New DataSet("ydhinfo")
 
-        da = New OleDb.OleDbDataAdapter()
         da = New OleDb.OleDbDataAdapter()
 
         da.SelectCommand = _
@@ -112,7 +108,6 @@ Partial Class deletedata
 
         ds = New DataSet()
 
-        da = New OleDb.OleDbDataAdapter()
         da = New OleDb.OleDbDataAdapter()
 
         ' Only rows with a non-blank 姓名 are loaded, so only registered slots are rewritten.
@@ -177,10 +172,8 @@ Partial Class deletedata
             Dim da As OleDb.OleDbDataAdapter
             Dim oleDbCmdBd As System.Data.OleDb.OleDbCommandBuilder
             Dim dr As DataRow
-            ds = New DataSet()
             ds = New DataSet("ydhinfo")
 
-            da = New OleDb.OleDbDataAdapter()
             da = New OleDb.OleDbDataAdapter()
 
             da.SelectCommand = _

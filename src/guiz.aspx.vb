@@ -19,7 +19,7 @@ Partial Class guiz
 
     Private Sub getguiz()
         Dim OleDbDataAdapter1 As OleDbDataAdapter
-        Dim OleDbDataset1 As DataSet = New DataSet
+        Dim OleDbDataset1 As DataSet
         Dim oleDbCommandBuilder1 As OleDbCommandBuilder
         Dim OleDbRow As DataRow
 
@@ -27,7 +27,6 @@ Partial Class guiz
 
 
         OleDbDataAdapter1 = New OleDbDataAdapter
-        OleDbDataAdapter1 = New OleDbDataAdapter()
         OleDbDataAdapter1.SelectCommand = New OleDbCommand("select * from ydhinfo", OleDbCon)
         oleDbCommandBuilder1 = New OleDbCommandBuilder(OleDbDataAdapter1)
         OleDbDataAdapter1.Fill(OleDbDataset1, "ydhinfo")

@@ -76,11 +76,9 @@ Partial Class leaderedit
 
 
                 Dim myDS1 As DataSet  ' 创建 DataSet 
-                myDS1 = New DataSet()
                 myDS1 = New DataSet("groupinfo")
                 '将数据保存到 DataSet 中
                 Dim oleAdapter As OleDbDataAdapter
-                oleAdapter = New OleDbDataAdapter()
                 oleAdapter = New OleDbDataAdapter()
                 oleAdapter.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
                 ' Update runs through commands built from this SELECT. groupinfo must return a

@@ -44,11 +44,10 @@ Partial Public Class newtest
     ''' no such row, the label is left as it is.
     ''' </summary>
     Private Sub ydhname()
-        Dim myds As New DataSet
+        Dim myds As DataSet
         Dim dr As DataRow  '定义行
         myds = New DataSet("ydhinfo")
         Dim da As New OleDb.OleDbDataAdapter
-        da = New OleDb.OleDbDataAdapter
         da.SelectCommand = New OleDb.OleDbCommand("select * from ydhinfo", OleDbCon)
         Dim oCB As New OleDb.OleDbCommandBuilder(da)
         da.Fill(myds, "ydhinfo")
@@ -64,11 +63,10 @@ Partial Public Class newtest
 
     Private Sub xminfo()
         connectData() '使用全局变量连接数据库 
-        Dim myds As New DataSet
+        Dim myds As DataSet
         Dim dr As DataRow  '定义行
         myds = New DataSet("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
-        da = New OleDb.OleDbDataAdapter
         da.SelectCommand = New OleDb.OleDbCommand("select 索引序号,单位名称,组别 from groupinfo order by 索引序号", OleDbCon)
         Dim oCB As New OleDb.OleDbCommandBuilder(da)
         da.Fill(myds, "groupinfo")
@@ -90,11 +88,10 @@ Partial Public Class newtest
             Dim mylabel As Label '定义运动员号数
             Dim OleDbCom As OleDb.OleDbCommandBuilder
             Dim dr As DataRow  '定义行
-            Dim myds As New DataSet
+            Dim myds As DataSet
             myds = New DataSet("xiangmushezhi")
 
             Dim da As New OleDb.OleDbDataAdapter
-            da = New OleDb.OleDbDataAdapter
 
             '选择参赛的项目
             If txtzuindex1.Text = 1 And p_xmsex = "1" Then
@@ -243,13 +240,12 @@ Partial Public Class newtest
         TextBox5.Text = Session("User_PWD").ToString '密码记录在txtbox5中
         connectData() '使用全局变量连接数据库
 
-        Dim myds As New DataSet
+        Dim myds As DataSet
         Dim dr As DataRow  '定义行
         '验证密码
         Dim compwid As Integer = 0
         myds = New DataSet("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
-        da = New OleDb.OleDbDataAdapter
 
         '选择索引号与组别号
         mygroupindex = "Select * from groupinfo "
@@ -269,11 +265,10 @@ Partial Public Class newtest
             Response.Write("<script>alert('所选参赛单位的登陆密码不正确！无法登记或查询！');window.location.href='login.aspx'</script>")
             Response.End()
         Else
-            Dim myds1 As New DataSet
+            Dim myds1 As DataSet
             Dim dr1 As DataRow  '定义行
             myds1 = New DataSet("groupinfo")
             Dim da1 As New OleDb.OleDbDataAdapter
-            da1 = New OleDb.OleDbDataAdapter
             da1.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo", OleDbCon)
             '得到计量值
             Dim oCB1 As New OleDb.OleDbCommandBuilder(da1)
@@ -300,13 +295,12 @@ Partial Public Class newtest
         TextBox5.Text = Session("User_PWD").ToString '密码记录在txtbox5中
         connectData() '使用全局变量连接数据库
 
-        Dim myds As New DataSet
+        Dim myds As DataSet
         Dim dr As DataRow  '定义行
         '验证密码
         Dim compwid As Integer = 0
         myds = New DataSet("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
-        da = New OleDb.OleDbDataAdapter
 
         '选择索引号与组别号
         mygroupindex = "Select * from groupinfo "
@@ -324,11 +318,10 @@ Partial Public Class newtest
             Response.Write("<script>alert('所选参赛单位的登陆密码不正确！无法登记或查询！');window.location.href='login.aspx'</script>")
             Response.End()
         Else
-            Dim myds1 As New DataSet
+            Dim myds1 As DataSet
             Dim dr1 As DataRow  '定义行
             myds1 = New DataSet("groupinfo")
             Dim da1 As New OleDb.OleDbDataAdapter
-            da1 = New OleDb.OleDbDataAdapter
             da1.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo", OleDbCon)
             '得到计量值
             Dim oCB1 As New OleDb.OleDbCommandBuilder(da1)
@@ -351,11 +344,10 @@ Partial Public Class newtest
     Private Sub adminmanhmfanweiinfo() '手工传值参赛单位
         connectData() '使用全局变量连接数据库
 
-        Dim myds1 As New DataSet
+        Dim myds1 As DataSet
         Dim dr1 As DataRow  '定义行
         myds1 = New DataSet("groupinfo")
         Dim da1 As New OleDb.OleDbDataAdapter
-        da1 = New OleDb.OleDbDataAdapter
         da1.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo", OleDbCon)
         '得到计量值
         Dim oCB1 As New OleDb.OleDbCommandBuilder(da1)
@@ -377,11 +369,10 @@ Partial Public Class newtest
     Private Sub adminwomenhmfanweiinfo() '手工传值参赛单位
         connectData() '使用全局变量连接数据库
 
-        Dim myds1 As New DataSet
+        Dim myds1 As DataSet
         Dim dr1 As DataRow  '定义行
         myds1 = New DataSet("groupinfo")
         Dim da1 As New OleDb.OleDbDataAdapter
-        da1 = New OleDb.OleDbDataAdapter
         da1.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo", OleDbCon)
         '得到计量值
         Dim oCB1 As New OleDb.OleDbCommandBuilder(da1)
@@ -516,12 +507,11 @@ Partial Public Class newtest
             connectData()
             '相比上次登陆时间，设置登陆的有效时间
             Dim dcommand As OleDb.OleDbCommandBuilder
-            Dim myds As New DataSet
+            Dim myds As DataSet
             Dim lasttimedr As DataRow
             Dim lasttimedt As Date
             myds = New DataSet("ydhinfo")
             Dim myda As New OleDb.OleDbDataAdapter
-            myda = New OleDb.OleDbDataAdapter
             myda.SelectCommand = New OleDb.OleDbCommand("select * from ydhinfo", OleDbCon)
             dcommand = New OleDb.OleDbCommandBuilder(myda)
             myda.Fill(myds, "ydhinfo")
@@ -552,7 +542,6 @@ Partial Public Class newtest
             Dim mygroupinfo As DataSet '定义数据集
             mygroupinfo = New DataSet()
             Dim daxz As New OleDb.OleDbDataAdapter
-            daxz = New OleDb.OleDbDataAdapter
             daxz.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo where len(trim(单位名称))=0", OleDbCon)
             Dim oCBxz As New OleDb.OleDbCommandBuilder(daxz)
             daxz.Fill(mygroupinfo, "groupinfo")
@@ -589,12 +578,11 @@ Partial Public Class newtest
         '验证用户名密码的正确性
         Dim mygroupindex As String
         Dim compwid As Integer = 0 '记录数次
-        Dim myds As New DataSet
+        Dim myds As DataSet
         Dim dr As DataRow  '定义行
         '验证密码
         myds = New DataSet("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
-        da = New OleDb.OleDbDataAdapter
         '选择索引号与组别号
         mygroupindex = "Select * from groupinfo "
         mygroupindex = mygroupindex & "where  索引序号=" & DropDownList6.SelectedIndex + 1
@@ -681,12 +669,11 @@ Partial Public Class newtest
         connectData() '使用全局变量连接数据库
 
         Dim compwid As Integer = 0 '记录数次
-        Dim myds As New DataSet
+        Dim myds As DataSet
         Dim dr As DataRow  '定义行
         '验证密码
         myds = New DataSet("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
-        da = New OleDb.OleDbDataAdapter
 
         Dim mygroupindex As String
         mygroupindex = "Select * from groupinfo where "
@@ -742,12 +729,11 @@ Partial Public Class newtest
         connectData() '使用全局变量连接数据库
 
         Dim compwid As Integer = 0 '记录数次
-        Dim myds As New DataSet
+        Dim myds As DataSet
         Dim dr As DataRow  '定义行
         '验证密码
         myds = New DataSet("groupinfo")
         Dim da As New OleDb.OleDbDataAdapter
-        da = New OleDb.OleDbDataAdapter
 
         Dim mygroupindex As String
         mygroupindex = "Select * from groupinfo where "
@@ -801,8 +787,7 @@ Partial Public Class newtest
         Dim jlxz As Integer '接力项目N项
 
         Dim da As New OleDb.OleDbDataAdapter
-        da = New OleDb.OleDbDataAdapter
-        Dim xzzb As New DataSet '定义数据集 限制指标
+        Dim xzzb As DataSet '定义数据集 限制指标
         xzzb = New DataSet("groupinfo")
         da.SelectCommand = New OleDb.OleDbCommand("select * from groupinfo where 索引序号=" & (DropDownList6.SelectedIndex + 1).ToString, OleDbCon)
         Dim oCBxz As New OleDb.OleDbCommandBuilder(da)
@@ -823,7 +808,7 @@ Partial Public Class newtest
 
         '得到某个单位的数据集
 
-        Dim myrstjx As New DataSet '定义数据集
+        Dim myrstjx As DataSet '定义数据集
         myrstjx = New DataSet("allxm")
         da = New OleDb.OleDbDataAdapter
         Dim kclass As String

@@ -21,10 +21,9 @@ Partial Public Class photoreg
         connectData = OleDbCon
     End Function
     Private Sub ydhname()
-        Dim ds As New DataSet
+        Dim ds As DataSet
         ds = New DataSet("ydhinfo")
         Dim da As New OleDbDataAdapter
-        da = New OleDbDataAdapter
         da.SelectCommand = New OleDbCommand("select * from ydhinfo", OleDbCon)
         Dim cb As OleDbCommandBuilder
         cb = New OleDbCommandBuilder(da)
@@ -44,10 +43,9 @@ Partial Public Class photoreg
 
     Private Sub xminfo()
         connectData()
-        Dim ds As New DataSet
+        Dim ds As DataSet
         ds = New DataSet("groupinfo")
         Dim da As New OleDbDataAdapter
-        da = New OleDbDataAdapter
         da.SelectCommand = New OleDbCommand("select 索引序号,单位名称,组别 from groupinfo order by 索引序号", OleDbCon)
         Dim cb As OleDbCommandBuilder
         cb = New OleDbCommandBuilder(da)
@@ -81,12 +79,11 @@ Partial Public Class photoreg
         connectData()
 
         Dim sqlselect As String
-        Dim ds As New DataSet
+        Dim ds As DataSet
         ds = New DataSet("groupinfo")
 
 
         Dim da As New OleDbDataAdapter
-        da = New OleDbDataAdapter
         sqlselect = "Select * from groupinfo "
         sqlselect = sqlselect & "where  索引序号=" + (Me.DropDownList6.SelectedIndex + 1).ToString
         sqlselect = sqlselect & " and  报名密码=?"
@@ -115,10 +112,8 @@ Partial Public Class photoreg
 
         Else
 
-            ds = New DataSet
             ds = New DataSet("groupinfo")
 
-            da = New OleDbDataAdapter
             da = New OleDbDataAdapter
             da.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
 
@@ -155,12 +150,11 @@ Partial Public Class photoreg
         connectData()
 
         Dim sqlselect As String
-        Dim ds As New DataSet
+        Dim ds As DataSet
         ds = New DataSet("groupinfo")
 
 
         Dim da As New OleDbDataAdapter
-        da = New OleDbDataAdapter
         sqlselect = "Select * from groupinfo "
         sqlselect = sqlselect & "where  索引序号=" + (Me.DropDownList6.SelectedIndex + 1).ToString
         sqlselect = sqlselect & " and  报名密码=?"
@@ -189,10 +183,8 @@ Partial Public Class photoreg
 
         Else
 
-            ds = New DataSet
             ds = New DataSet("groupinfo")
 
-            da = New OleDbDataAdapter
             da = New OleDbDataAdapter
             da.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
 
@@ -224,10 +216,9 @@ Partial Public Class photoreg
         connectData()
 
 
-        Dim ds As New DataSet
+        Dim ds As DataSet
         ds = New DataSet("groupinfo")
         Dim da As New OleDbDataAdapter
-        da = New OleDbDataAdapter
         da.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
         Dim cb As OleDbCommandBuilder
         cb = New OleDbCommandBuilder(da)
@@ -258,10 +249,9 @@ Partial Public Class photoreg
         connectData()
 
 
-        Dim ds As New DataSet
+        Dim ds As DataSet
         ds = New DataSet("groupinfo")
         Dim da As New OleDbDataAdapter
-        da = New OleDbDataAdapter
         da.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
         Dim cb As OleDbCommandBuilder
         cb = New OleDbCommandBuilder(da)
@@ -414,11 +404,10 @@ Partial Public Class photoreg
 
             connectData()
 
-            Dim ds As New DataSet
+            Dim ds As DataSet
             Dim validdatetime As Date
             ds = New DataSet("ydhinfo")
             Dim da As New OleDbDataAdapter
-            da = New OleDbDataAdapter
             da.SelectCommand = New OleDbCommand("select * from ydhinfo", OleDbCon)
             Dim cb As OleDbCommandBuilder
             cb = New OleDbCommandBuilder(da)
@@ -454,7 +443,6 @@ Partial Public Class photoreg
             Dim ds1 As DataSet
             ds1 = New DataSet
             Dim da1 As New OleDbDataAdapter
-            da1 = New OleDbDataAdapter
             da1.SelectCommand = New OleDbCommand("select * from groupinfo where len(trim(单位名称))=0", OleDbCon)
             Dim cb1 As OleDbCommandBuilder
             cb1 = New OleDbCommandBuilder(da1)

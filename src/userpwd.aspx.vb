@@ -55,13 +55,9 @@ Partial Public Class userpwd
         connectData()
         strsearch = "888888"
 
-        dst = New DataSet
-
         dst = New DataSet("groupinfo")
 
         OleDbAdapter1 = New OleDbDataAdapter
-
-        OleDbAdapter1 = New OleDbDataAdapter()
 
         OleDbAdapter1.SelectCommand = New OleDbCommand("select * from groupinfo", OleDbCon)
         mySqlCommandBuilder = New OleDbCommandBuilder(OleDbAdapter1)
