@@ -73,7 +73,7 @@ Partial Public Class newtest
         For Each dr In myds.Tables("groupinfo").Rows
             ' The position of each item here is used elsewhere as 索引序号 minus one. 索引序号 values must
             ' therefore run 1, 2, 3 and so on, without gaps.
-            DropDownList6.Items.Add(dr.Item("索引序号").ToString + ".  " + dr.Item("单位名称") + "         " + dr.Item("组别")) '控件数据绑定（无需following）
+            DropDownList6.Items.Add(dr.Item("索引序号").ToString + ".  " + dr.Item("单位名称") + "         " + dr.Item("组别")) '控件数据绑定
         Next
     End Sub
 
@@ -161,7 +161,7 @@ Partial Public Class newtest
             Dim dbColList1 As DropDownList = DirectCast(Me.GridView1.Rows(im).Cells(1).FindControl("DropDownList1"), DropDownList)
 
             For Each dr In myds.Tables("xiangmushezhi").Rows
-                dbColList1.Items.Add(dr.Item("开设项目")) '控件数据绑定（无需following）
+                dbColList1.Items.Add(dr.Item("开设项目")) '控件数据绑定
             Next
 
             '设置参赛选项框
@@ -172,19 +172,19 @@ Partial Public Class newtest
             ' the right event only while the query returns the same rows in the same 索引序号 order.
             For i = 0 To dbColList1.Items.Count - 1
                 dbColList1.SelectedIndex = i
-                dbColList2.Items.Add(dbColList1.SelectedValue) '控件数据绑定（无需following）
+                dbColList2.Items.Add(dbColList1.SelectedValue) '控件数据绑定
             Next
 
             Dim dbColList3 As DropDownList = DirectCast(Me.GridView1.Rows(im).Cells(1).FindControl("DropDownList3"), DropDownList)
             For i = 0 To dbColList1.Items.Count - 1
                 dbColList1.SelectedIndex = i
-                dbColList3.Items.Add(dbColList1.SelectedValue) '控件数据绑定（无需following）
+                dbColList3.Items.Add(dbColList1.SelectedValue) '控件数据绑定
             Next
 
             Dim dbColList4 As DropDownList = DirectCast(Me.GridView1.Rows(im).Cells(1).FindControl("DropDownList4"), DropDownList)
             For i = 0 To dbColList1.Items.Count - 1
                 dbColList1.SelectedIndex = i
-                dbColList4.Items.Add(dbColList1.SelectedValue) '控件数据绑定（无需following）
+                dbColList4.Items.Add(dbColList1.SelectedValue) '控件数据绑定
             Next
 
             '全新绑定

@@ -108,7 +108,7 @@ Partial Public Class photoreg
         If i <> 1 Then
 
             Response.Write("<script>alert('" + "所选参赛单位的登陆密码不正确！无法登记或查询！" + "');window.location.href='login.aspx'" + "</script>")
-            Response.[End]()
+            Response.End()
 
         Else
 
@@ -179,7 +179,7 @@ Partial Public Class photoreg
         If i <> 1 Then
 
             Response.Write("<script>alert('" + "所选参赛单位的登陆密码不正确！无法登记或查询！" + "');window.location.href='login.aspx'" + "</script>")
-            Response.[End]()
+            Response.End()
 
         Else
 
@@ -430,7 +430,7 @@ Partial Public Class photoreg
             If span.TotalSeconds > 86400 Then
                 OleDbCon.Close()
                 Response.Write("<script>alert('" + "超过了报名的有效期限！无法登记或查询！" + "');window.location.href='login.aspx'" + "</script>")
-                Response.[End]()
+                Response.End()
                 Exit Sub
 
             Else
@@ -554,7 +554,7 @@ Partial Public Class photoreg
     Protected Sub GridView1_RowCommand(ByVal sender As Object, ByVal e As GridViewCommandEventArgs) Handles GridView1.RowCommand
         Dim row As GridViewRow = DirectCast(DirectCast(e.CommandSource, Button).Parent.Parent, GridViewRow)
         Dim i As Integer
-        i = row.RowIndex.ToString()
+        i = row.RowIndex
         connectData()
 
         Dim lb As Label = DirectCast(GridView1.Rows(i).Cells(1).FindControl("labelhm"), Label)
