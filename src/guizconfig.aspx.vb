@@ -56,7 +56,6 @@ Partial Class guizconfig
         Dim OleDbRow As DataRow
         Dim oleDbCommandBuilder1 As OleDbCommandBuilder
         Dim OleDbDataset1 As DataSet
-        Dim updatestring As String
 
 
         OleDbDataAdapter1 = New OleDbDataAdapter
@@ -77,9 +76,7 @@ Partial Class guizconfig
 
         Try
             OleDbDataAdapter1.Update(OleDbDataset1.Tables("ydhinfo")) '这一步是更新到数据库中
-            updatestring = "config.aspx"
-
-            Response.Redirect(updatestring)
+            Response.Redirect("config.aspx")
         Catch err As Exception
             Return
         Finally

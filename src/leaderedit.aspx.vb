@@ -62,14 +62,14 @@ Partial Class leaderedit
 
                 Dim mancoach As TextBox
                 Dim manleader As TextBox
-                Dim womenleader As TextBox
-                Dim womencoach As TextBox
+                Dim doctor As TextBox
+                Dim staff As TextBox
                 Dim Tbconnect As TextBox
                 ' These IDs must match the text boxes in the DataList edit template.
                 manleader = e.Item.FindControl("Tbmanleader")
                 mancoach = e.Item.FindControl("Tbmancoach")
-                womenleader = e.Item.FindControl("Tbwomenleader")
-                womencoach = e.Item.FindControl("Tbwomencoach")
+                doctor = e.Item.FindControl("Tbwomenleader")
+                staff = e.Item.FindControl("Tbwomencoach")
                 Tbconnect = e.Item.FindControl("Tbconnect")
 
                 connectData()
@@ -94,13 +94,13 @@ Partial Class leaderedit
                 findso = False
                 Dim v_manleader As String
                 Dim v_mancoach As String
-                Dim v_womenleader As String
-                Dim v_womancoach As String
+                Dim v_doctor As String
+                Dim v_staff As String
                 Dim v_connect As String
                 v_manleader = Trim(manleader.Text)
                 v_mancoach = Trim(mancoach.Text)
-                v_womenleader = Trim(womenleader.Text)
-                v_womancoach = Trim(womencoach.Text)
+                v_doctor = Trim(doctor.Text)
+                v_staff = Trim(staff.Text)
                 v_connect = Trim(Tbconnect.Text)
 
                 For Each OneRow In myDS1.Tables("groupinfo").Rows
@@ -111,8 +111,8 @@ Partial Class leaderedit
                         ' 教练, Tbwomenleader to 医生, Tbwomencoach to 工作人员, and Tbconnect to 联系电话.
                         OneRow.Item("领队") = v_manleader
                         OneRow.Item("教练") = v_mancoach
-                        OneRow.Item("医生") = v_womenleader
-                        OneRow.Item("工作人员") = v_womancoach
+                        OneRow.Item("医生") = v_doctor
+                        OneRow.Item("工作人员") = v_staff
                         OneRow.Item("联系电话") = v_connect
                         findso = True
                         Exit For

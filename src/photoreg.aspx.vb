@@ -60,7 +60,7 @@ Partial Public Class photoreg
         Next
 
     End Sub
-    Private Sub regetxiangmum()
+    Private Sub regetphotos()
         Dim rowcount, i As Integer
         rowcount = GridView1.Rows.Count
         connectData()
@@ -489,7 +489,7 @@ Partial Public Class photoreg
 
         GridView1.DataSource = groupGetData2()
         GridView1.DataBind()
-        regetxiangmum()
+        regetphotos()
 
         GridView1.Visible = True
         Button2.Visible = True
@@ -508,7 +508,7 @@ Partial Public Class photoreg
 
         GridView1.DataSource = groupGetData3()
         GridView1.DataBind()
-        regetxiangmum()
+        regetphotos()
 
         GridView1.Visible = True
         Button2.Visible = True
